@@ -65,6 +65,7 @@ Public Class GrpTextGetTests
                 Application.OpenForms(0).Close()
             End Sub
         timer.Start()
+        ' Started as Sub Main starts it, through the application framework and OnCreateMainForm.
         Dim app As New Global.GrpTextGet.My.MyApplication()
         app.Run(New String() {})
         Assert.Equal("テキスト抽出", title)
@@ -108,6 +109,7 @@ Public Class GrpTextGetTests
 
             File.WriteAllText(input, "a" & vbLf & "b" & vbLf)
             File.WriteAllText(output, "old")
+            ' The save dialog's own overwrite prompt comes first, then the program's message.
             Assert.Equal({"file", "message", "message"}, Press(form.BtnGet, output))
             Assert.Equal("old", File.ReadAllText(output))
         End Using

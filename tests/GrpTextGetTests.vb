@@ -18,10 +18,8 @@ Public Class GrpTextGetTests
                 Dim nameBox = FindNameBox(dialog)
                 seen.Add(If(nameBox Is Nothing, "message", "file"))
                 Dim choice = dialog.AcceptButton
-                If nameBox IsNot Nothing AndAlso pending.Count = 0 Then
-                    choice = dialog.CancelButton
-                ElseIf nameBox IsNot Nothing Then
-                    nameBox.Text = pending.Dequeue()
+                If nameBox IsNot Nothing Then
+                    If pending.Count = 0 Then choice = dialog.CancelButton Else nameBox.Text = pending.Dequeue()
                 End If
                 ' Pressed after this tick returns, with the timer going, so that a window the press opens
                 ' in turn is answered too.
